@@ -76,7 +76,7 @@ Partial Public Class frmFbMain
         Dim aFlg As Boolean = False
         Try
             _BasicDirName = FilePathSet(Application.StartupPath)
-            _keyDirName = FilePathSet(_path)
+            _keyDirName = FilePathSet(System.IO.Path.GetFullPath(_path))
 
             ' Merging the application folder into itself would delete its own settings, so it is
             ' skipped.
@@ -247,13 +247,11 @@ Partial Public Class frmFbMain
                                 System.Environment.GetFolderPath( _
                                 Environment.SpecialFolder.Desktop)))
 
-            Call Me.MergeXML(System.IO.Path.GetFullPath( _
-                                System.Environment.GetFolderPath( _
-                                Environment.SpecialFolder.System)))
+            Call Me.MergeXML(System.Environment.GetFolderPath( _
+                                Environment.SpecialFolder.System))
 
-            Call Me.MergeXML(System.IO.Path.GetFullPath( _
-                                System.Environment.GetFolderPath( _
-                                Environment.SpecialFolder.Programs)))
+            Call Me.MergeXML(System.Environment.GetFolderPath( _
+                                Environment.SpecialFolder.Programs))
 
 
             'ログインの認証

@@ -565,15 +565,6 @@ Partial Public Class frmFbMain
 
 #Region "ini書込み"
 
-    Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
-    (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, _
-    ByVal lpReturnedString As String, ByVal nSize As Int32, ByVal lpFileName As String) As Int32
-
-    Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" _
-    (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, _
-    ByVal lpFileName As String) As Int32
-
-
     Function GetIni(ByVal ApName As String, ByVal KeyName As String, ByVal Defaults As String, ByVal Filename As String) As String
         Dim res As String
         ' The 255-character buffer limits the value read, and longer values are cut off.

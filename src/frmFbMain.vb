@@ -7,23 +7,6 @@ Imports System.Windows.Forms
 Partial Public Class frmFbMain
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The ...A entry points take ANSI strings, and a Declare with no Ansi or Unicode keyword
-    ''' marshals String as ANSI too. Characters outside the system code page therefore do not
-    ''' survive a round trip through the INI file.
-    ''' </summary>
-    Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" ( _
-ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-
-    ''' <summary>
-    ''' lpReturnedString is ByVal String, so the caller must pre-size it to at least nSize
-    ''' characters. The API writes into that buffer and returns the count copied, excluding the
-    ''' terminating null. Only that many leading characters are valid; the rest is leftover padding.
-    ''' </summary>
-    Public Declare Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileStringA" ( _
-ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-
-
     Dim mAppid As String = "YOUR_APP_ID"
     ''' <summary>
     ''' The second element is one comma-separated string holding several permissions, not one
