@@ -281,7 +281,6 @@ Partial Public Class frmFbMain
                 'イメージを表示する
                 lsvFriends.Items.Add(av(i)(0).ToString(), i)
 
-                img.Dispose()
                 r = Nothing
             Next
         Catch ex As Exception

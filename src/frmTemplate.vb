@@ -62,7 +62,7 @@ Public Class frmTemplate
 
         Dim hoge As Integer
         '    'Iniファイルから読み込み
-        hoge = frmFbMain.GetIni("facebook", "TempHeight", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
+        hoge = frmFbMain.GetIni("facebook", "TempHeight", Me.Height, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
         ' Negative stored values are raised to 0. Windows Forms raises a height or width below
         ' MinimumSize (855 x 488) to that size, so 0 gives the minimum window.
         If hoge < 0 Then
@@ -72,7 +72,7 @@ Public Class frmTemplate
         End If
 
         '    'Iniファイルから読み込み
-        hoge = frmFbMain.GetIni("facebook", "TempWidth", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
+        hoge = frmFbMain.GetIni("facebook", "TempWidth", Me.Width, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
         If hoge < 0 Then
             Me.Width = 0
         Else
