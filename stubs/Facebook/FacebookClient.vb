@@ -6,10 +6,10 @@ Imports System.Web.Script.Serialization
 
 Public Class FacebookClient
 
-    Private ReadOnly _accessToken As String
-
+    ''' <summary>
+    ''' Sign-in approves every user, so any token is taken.
+    ''' </summary>
     Public Sub New(ByVal accessToken As String)
-        _accessToken = accessToken
     End Sub
 
     ''' <summary>
@@ -24,31 +24,31 @@ Public Class FacebookClient
     ''' </summary>
     Public Function Post(ByVal parameters As Object) As Object
         Dim args As IDictionary(Of String, Object) = DirectCast(parameters, IDictionary(Of String, Object))
-        Dim method As String = CStr(Arg(args, "method"))
+        Dim method As String = CStr(Field(args, "method"))
         If method Is Nothing Then Throw New FacebookApiException("No method was given.")
         If method.StartsWith("facebook.") Then method = method.Substring("facebook.".Length)
 
         Dim store As Dictionary(Of String, Object) = FacebookStore.Load()
         Dim meId As String = CStr(store("me"))
-        Dim owner As String = If(Arg(args, "uid"), meId).ToString()
+        Dim owner As String = If(Field(args, "uid"), meId).ToString()
         Dim row As Dictionary(Of String, Object)
         Dim answer As Object
 
         Select Case method
             Case "stream.publish"
-                Dim source As String = If(Arg(args, "target_id"), meId).ToString()
+                Dim source As String = If(Field(args, "target_id"), meId).ToString()
                 row = FacebookStore.AddRow(store, "stream", "post_id", source)
                 row("source_id") = source
                 row("actor_id") = meId
-                row("message") = Arg(args, "message")
+                row("message") = Field(args, "message")
                 row("created_time") = DateTimeOffset.UtcNow.ToUnixTimeSeconds()
                 answer = row("post_id")
             Case "photos.upload"
-                Dim media As FacebookMediaObject = DirectCast(Arg(args, "source"), FacebookMediaObject)
+                Dim media As FacebookMediaObject = DirectCast(Field(args, "source"), FacebookMediaObject)
                 row = FacebookStore.AddRow(store, "photo", "pid", owner)
-                row("aid") = Arg(args, "aid")
+                row("aid") = Field(args, "aid")
                 row("owner") = owner
-                row("caption") = Arg(args, "caption")
+                row("caption") = Field(args, "caption")
                 row("file_name") = media.FileName
                 row("content_type") = media.ContentType
                 row("size") = media.Value.Length
@@ -56,20 +56,20 @@ Public Class FacebookClient
             Case "photos.createAlbum"
                 row = FacebookStore.AddRow(store, "album", "aid", owner)
                 row("owner") = owner
-                row("name") = Arg(args, "name")
+                row("name") = Field(args, "name")
                 row("can_upload") = True
                 answer = FacebookStore.Answer(row, "")
             Case "links.post"
                 row = FacebookStore.AddRow(store, "link", "link_id", owner)
                 row("owner") = owner
-                row("url") = Arg(args, "url")
-                row("comment") = Arg(args, "comment")
+                row("url") = Field(args, "url")
+                row("comment") = Field(args, "comment")
                 answer = row("link_id")
             Case "notes.create"
                 row = FacebookStore.AddRow(store, "note", "note_id", meId)
                 row("uid") = meId
-                row("title") = Arg(args, "title")
-                row("content") = Arg(args, "content")
+                row("title") = Field(args, "title")
+                row("content") = Field(args, "content")
                 answer = row("note_id")
             Case Else
                 Throw New FacebookApiException("Unknown method: " & method)
@@ -79,18 +79,21 @@ Public Class FacebookClient
         Return answer
     End Function
 
-    Private Shared Function Arg(ByVal args As IDictionary(Of String, Object), ByVal name As String) As Object
-        Dim value As Object = Nothing
-        args.TryGetValue(name, value)
-        Return value
-    End Function
-
 End Class
 
 ''' <summary>
 ''' The JSON store: "me" holds the signed-in user's uid, every other key a table of rows.
 ''' </summary>
 Friend Module FacebookStore
+
+    ''' <summary>
+    ''' A field of a row or a parameter of a post; Nothing where it is missing.
+    ''' </summary>
+    Friend Function Field(ByVal fields As IDictionary(Of String, Object), ByVal name As String) As Object
+        Dim value As Object = Nothing
+        fields.TryGetValue(name, value)
+        Return value
+    End Function
 
     Friend Function StorePath() As String
         Dim path As String = Environment.GetEnvironmentVariable("FACEBOOK_STUB_DATA")
@@ -128,8 +131,8 @@ Friend Module FacebookStore
     Friend Function Answer(ByVal value As Object, ByVal column As String) As Object
         If TypeOf value Is IDictionary(Of String, Object) Then
             Dim obj As New JsonObject
-            For Each field In DirectCast(value, IDictionary(Of String, Object))
-                obj.Add(field.Key, Answer(field.Value, field.Key))
+            For Each pair In DirectCast(value, IDictionary(Of String, Object))
+                obj.Add(pair.Key, Answer(pair.Value, pair.Key))
             Next
             Return obj
         ElseIf TypeOf value Is String Then

@@ -98,12 +98,6 @@ Friend Class FqlQuery
         End If
     End Sub
 
-    Private Shared Function Field(ByVal row As IDictionary(Of String, Object), ByVal column As String) As Object
-        Dim value As Object = Nothing
-        row.TryGetValue(column, value)
-        Return value
-    End Function
-
     ''' <summary>
     ''' Ids and values compare as text.
     ''' </summary>
