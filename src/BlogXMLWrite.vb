@@ -113,23 +113,26 @@ Public Class BlogXMLWrite
 
             If String.IsNullOrEmpty(filePath) Then
 
-                Dim reader As New FileStream(filename, FileMode.Open)
-                Dim cls As XMLDatablg()
-                Dim new_switch As Boolean = False
+                ' Using closes the file when Deserialize throws too.
+                Using reader As New FileStream(filename, FileMode.Open)
+                    Dim cls As XMLDatablg()
+                    Dim new_switch As Boolean = False
 
-                cls = CType(reader_.Deserialize(reader), XMLDatablg())
-                reader.Close()
+                    cls = CType(reader_.Deserialize(reader), XMLDatablg())
+                    reader.Close()
 
-                Return cls
+                    Return cls
+                End Using
             Else
-                Dim reader As New FileStream(filePath, FileMode.Open)
-                Dim cls As XMLDatablg()
-                Dim new_switch As Boolean = False
+                Using reader As New FileStream(filePath, FileMode.Open)
+                    Dim cls As XMLDatablg()
+                    Dim new_switch As Boolean = False
 
-                cls = CType(reader_.Deserialize(reader), XMLDatablg())
-                reader.Close()
+                    cls = CType(reader_.Deserialize(reader), XMLDatablg())
+                    reader.Close()
 
-                Return cls
+                    Return cls
+                End Using
 
             End If
 

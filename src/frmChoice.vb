@@ -48,6 +48,8 @@ Public Class frmChoice
                 lsvFPage.Items.Add(_value(idx)(0).ToString, idx)
                 lsvFPage.Items(idx).ToolTipText = _value(idx)(0) & vbNewLine & "いいね！：" & _value(idx)(2) & vbNewLine & "PageType：" & _value(idx)(3)
                 bmp.Dispose()
+                img.Close()
+                myWc.Dispose()
             Next
 
         Catch e As Facebook.FacebookApiException
@@ -78,8 +80,8 @@ Public Class frmChoice
             frmFbMain.targetId = ""
         Else
             For idx As Integer = 0 To lsvFPage.Items.Count - 1
-                ' Matches by name, so of pages sharing a name the first one's ID is returned.
-                If lsvFPage.SelectedItems(0).Text = lsvFPage.Items(idx).Text Then
+                ' Matches by position, so of pages sharing a name the selected one's ID is returned.
+                If lsvFPage.SelectedItems(0).Index = idx Then
                     frmFbMain.targetId = idStr(idx)
                     Exit For
                 End If
