@@ -293,6 +293,13 @@ Public Class frmEditBox
 
         Try
 
+            ' Banned characters that come in by pasting, past the key filter, are taken out again.
+            If txtInput.Text.IndexOfAny(_banChar) >= 0 Then
+                txtInput.Text = String.Concat(txtInput.Text.Split(_banChar))
+                txtInput.Select(txtInput.TextLength, 0)
+                Exit Sub
+            End If
+
             '登録不可の文字列無し－空でなければOKボタン肯定
             If _banStr.Count < 1 Then
                 ' Without banned entries the warning is never shown; when the box is empty and

@@ -26,6 +26,7 @@ Partial Public Class frmFbMain
                 .strPermissions = mPermissions
                 .bolLogout = True
                 .ShowDialog()
+                .Dispose()
             End With
         End If
         ' Login runs first so the token is set before the page steps that follow.
@@ -45,6 +46,8 @@ Partial Public Class frmFbMain
                 .strPermissions = mPermissions
                 .bolLogout = False
                 .ShowDialog()
+                ' FbOAuthResult is a plain field, so it can still be read after the dialog is freed.
+                .Dispose()
             End With
 
             ' If the dialog closes without a result, the token keeps its previous value.
@@ -53,10 +56,10 @@ Partial Public Class frmFbMain
             If fbApp.FbOAuthResult.IsSuccess Then
                 token = fbApp.FbOAuthResult.AccessToken.ToString()
                 'UserID入力変更
+                ' gUid is reset to "me()" on each login, whatever tab is shown, so the profile query
+                ' targets the signed-in user.
+                gUid = "me()"
                 If tbcPersonal.SelectedIndex = 0 Then
-                    ' gUid is reset to "me()" on each login so the profile query targets the
-                    ' signed-in user.
-                    gUid = "me()"
                     GetPersonalInfo()
                 ElseIf tbcPersonal.SelectedIndex = 1 Then
                     GetFriendListPic()
@@ -252,6 +255,7 @@ Partial Public Class frmFbMain
 
         '一覧クリア
         lsvFriends.Items.Clear()
+        imlFriends.Images.Clear()
 
         'イメージをメモリに読み込む
         Dim iw As Integer = 50
@@ -272,12 +276,18 @@ Partial Public Class frmFbMain
                 Dim r = av(i)
                 url = av(i)(1).ToString
 
-                Dim web As System.Net.WebClient = New System.Net.WebClient()
-                'データを取得する
-                Dim st As System.IO.Stream = web.OpenRead(url)
-                Dim img As Image = Image.FromStream(st)
-                'イメージリストに追加
-                imlFriends.Images.Add(img)
+                Try
+                    'データを取得する
+                    Using web As System.Net.WebClient = New System.Net.WebClient(), st As System.IO.Stream = web.OpenRead(url), img As Image = Image.FromStream(st)
+                        'イメージリストに追加
+                        ' A copy goes in, which needs neither the stream nor img.
+                        imlFriends.Images.Add(New Bitmap(img))
+                    End Using
+                Catch ex As Exception
+                    ' A picture that can't be had leaves a blank one, so the friend is still listed.
+                    imlFriends.Images.Add(New Bitmap(iw, ih))
+                    cLogger.errLog(DirName, ex.StackTrace)
+                End Try
                 'イメージを表示する
                 lsvFriends.Items.Add(av(i)(0).ToString(), i)
 

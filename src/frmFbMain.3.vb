@@ -33,11 +33,13 @@ Partial Public Class frmFbMain
                     htmlString = _Query(0)(1).ToString.Trim
 
                     webClients(idx) = New System.Net.WebClient()
-                    Dim _str As Stream = webClients(idx).OpenRead(htmlString)
-                    Dim _Bit As New Bitmap(_str)
-                    _str.Close()
-
-                    dgvWall("columnImage", idx).Value = _Bit
+                    ' The grid gets a copy, so the client, the stream and the picture read from it
+                    ' are released here, on an error too.
+                    Using webClients(idx)
+                        Using _str As Stream = webClients(idx).OpenRead(htmlString), _Bit As New Bitmap(_str)
+                            dgvWall("columnImage", idx).Value = New Bitmap(_Bit)
+                        End Using
+                    End Using
                     dgvWall("columnName", idx).Value = _Query(0)(0).ToString.Trim
                 End If
             Next
@@ -124,10 +126,10 @@ Partial Public Class frmFbMain
                 Exit Sub
             End If
 
-            ' With no target file yet, the source is moved over whole and no renaming is needed.
-            ' ToDatas may be Nothing here, so this check must stay ahead of the merge loop.
-            If Not (System.IO.File.Exists(aPath)) Then
-                File.Copy(cPath, aPath)
+            ' With no target file yet, or one that yields no entries, the source is moved over whole
+            ' and no renaming is needed. This check must stay ahead of the merge loop.
+            If Not (System.IO.File.Exists(aPath)) Or ToDatas Is Nothing Then
+                File.Copy(cPath, aPath, True)
                 File.Delete(cPath)
                 Exit Sub
             End If
@@ -184,8 +186,8 @@ Partial Public Class frmFbMain
                 Exit Sub
             End If
 
-            If Not (System.IO.File.Exists(aPath)) Then
-                File.Copy(cPath, aPath)
+            If Not (System.IO.File.Exists(aPath)) Or ToDatas Is Nothing Then
+                File.Copy(cPath, aPath, True)
                 File.Delete(cPath)
                 Exit Sub
             End If
@@ -279,7 +281,7 @@ Partial Public Class frmFbMain
                                             DirName & System.Environment.MachineName & "-" & _
                                             System.Environment.UserName & "sns.ini"))
 
-            If Me.cmbFPages.Items.Count > sIndex Or sIndex >= 0 Then
+            If Me.cmbFPages.Items.Count > sIndex And sIndex >= 0 Then
                 Me.cmbFPages.SelectedIndex = sIndex
             Else
                 Me.cmbFPages.SelectedIndex = 0
@@ -466,9 +468,9 @@ Partial Public Class frmFbMain
                 .ContentType = "image/tiff"
             End If
         End With
-        mdObj.SetValue(System.IO.File.ReadAllBytes(txtSansho.Text))
 
         Try
+            mdObj.SetValue(System.IO.File.ReadAllBytes(txtSansho.Text))
             _fbClient = New Facebook.FacebookClient(frmFbMain.token)
 
             _dict = New Dictionary(Of String, Object)
@@ -523,9 +525,9 @@ Partial Public Class frmFbMain
             End If
 
         End With
-        mdObj.SetValue(System.IO.File.ReadAllBytes(Me.txtSansho.Text))
 
         Try
+            mdObj.SetValue(System.IO.File.ReadAllBytes(Me.txtSansho.Text))
 
             'まず既存、無ければ新規アルバムを取得
             _fbClient = New Facebook.FacebookClient(frmFbMain.token)

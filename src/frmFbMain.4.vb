@@ -34,9 +34,8 @@ Partial Public Class frmFbMain
                         End If
                     Next
                 End If
-                ' With no page selected, SelectedIndex is -1 and this throws. The Catch below
-                ' handles it after the album list has already been refilled.
-                Dim tmpList As ListItem = CType(cmbFPages.Items(cmbFPages.SelectedIndex), ListItem)
+                ' With no page selected this is an empty entry, which counts as an administered page.
+                Dim tmpList As ListItem = CType(cmbFPages.SelectedItem, ListItem)
                 If tmpList.FanFlag Then
                     'イイネページはアルバムを作成できない
                     btnCreateAlbum.Enabled = False
@@ -105,8 +104,11 @@ Partial Public Class frmFbMain
             'OKボタンがクリックされたとき、選択されたファイル名を表示する
             txtSansho.Text = ofd.FileName
             picPost.SizeMode = PictureBoxSizeMode.Zoom
-            ' Image.FromFile keeps the file open for as long as the Image object lives.
+            ' Image.FromFile keeps the file open for as long as the Image object lives, so the
+            ' picture shown before is freed once the new one is in place.
+            Dim oldImage As Image = picPost.Image
             picPost.Image = System.Drawing.Image.FromFile(ofd.FileName)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
     End Sub
 
@@ -114,7 +116,9 @@ Partial Public Class frmFbMain
         ' DragEnter has already rejected drops whose first file has an unlisted extension.
         txtSansho.Text = e.Data.GetData(DataFormats.FileDrop)(0)
         picPost.SizeMode = PictureBoxSizeMode.Zoom
+        Dim oldImage As Image = picPost.Image
         picPost.Image = System.Drawing.Image.FromFile(e.Data.GetData(DataFormats.FileDrop)(0))
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub picPost_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles picPost.DragEnter
@@ -248,14 +252,12 @@ Partial Public Class frmFbMain
             Dim fb As New FacebookClient(token)
             Dim queryResultList As IList(Of Object) = fb.Query(SltSQL)
             ' Takes the first row, so friends with the same name resolve to whichever row comes
-            ' first. An empty result throws here; it is only logged and gUid keeps its previous
-            ' value.
+            ' first. An empty result throws here; it is only logged, and the tab stays as it is.
             gUid = queryResultList(0)(0)
+            tbcPersonal.SelectedIndex = 0
         Catch ex As Exception
             errLog(DirName, ex.StackTrace)
         End Try
-        ' The tab switches even when the lookup failed.
-        tbcPersonal.SelectedIndex = 0
     End Sub
 
     Private Sub btnMyPersonal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMyPersonal.Click
@@ -273,8 +275,8 @@ Partial Public Class frmFbMain
         ' Each display name maps to an HTML snippet offered by the template editor.
         Dim Tag As New Specialized.NameValueCollection
         Tag.Add("強調表示", "<strong>test</strong>")
-        Tag.Add("箇条書き", "<ol>" & vbCrLf & "<li>test</li>" & vbCrLf & "</ol>")
-        Tag.Add("箇条書き(行頭数字)", "<ul>" & vbCrLf & "<li>test</li>" & vbCrLf & "</ul>")
+        Tag.Add("箇条書き", "<ul>" & vbCrLf & "<li>test</li>" & vbCrLf & "</ul>")
+        Tag.Add("箇条書き(行頭数字)", "<ol>" & vbCrLf & "<li>test</li>" & vbCrLf & "</ol>")
         Tag.Add("引用", "<blockquote>test</blockquote>")
         Tag.Add("画像表示", "<img class=" & ControlChars.Quote & "photo_img img" & ControlChars.Quote & " src=test alt=" & ControlChars.Quote & ControlChars.Quote & " />")
         ' Saved before the dialog opens because the combo is cleared and rebuilt afterwards.
@@ -458,7 +460,9 @@ Partial Public Class frmFbMain
         For i = 0 To EachItems.Count - 1
             If EachItems.Keys(i) = CStr(lstPictures.SelectedItem) Then
                 picPost.SizeMode = PictureBoxSizeMode.Zoom
+                Dim oldImage As Image = picPost.Image
                 picPost.Image = System.Drawing.Image.FromFile(EachItems.Item(i))
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 txtSansho.Text = EachItems.Item(i)
                 Exit For
             End If
@@ -526,7 +530,7 @@ Partial Public Class frmFbMain
             Exit Sub
         End If
 
-        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "クリアします") = MsgBoxResult.Yes Then
+        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "クリアします") = MsgBoxResult.Yes Then
             txtLinkShosai.Text = ""
         End If
     End Sub
@@ -536,7 +540,7 @@ Partial Public Class frmFbMain
             Exit Sub
         End If
 
-        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "クリアします") = MsgBoxResult.Yes Then
+        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "クリアします") = MsgBoxResult.Yes Then
             txtNoteHonbun.Text = ""
         End If
     End Sub
@@ -546,7 +550,7 @@ Partial Public Class frmFbMain
             Exit Sub
         End If
 
-        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "クリアします") = MsgBoxResult.Yes Then
+        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "クリアします") = MsgBoxResult.Yes Then
             txtPicComment.Text = ""
         End If
     End Sub
@@ -556,7 +560,7 @@ Partial Public Class frmFbMain
             Exit Sub
         End If
 
-        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, "クリアします") = MsgBoxResult.Yes Then
+        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "クリアします") = MsgBoxResult.Yes Then
             txtHonbun.Text = ""
         End If
     End Sub
@@ -614,6 +618,7 @@ Partial Public Class frmFbMain
         Finally
 
             If Not frmCh Is Nothing Then
+                frmCh.Dispose()
                 frmCh = Nothing
             End If
         End Try

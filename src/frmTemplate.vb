@@ -192,13 +192,12 @@ Public Class frmTemplate
 
         Dim setName As String = String.Empty
         Dim xmlTemplate() As XMLTemplate = XMLData.TempReader()
-        ' Names already used by "facebook" entries are handed to the edit box as banned names,
-        ' whatever _ServiceName is.
+        ' Names already used by entries of this service are handed to the edit box as banned names.
         Dim banList() As String = New String() {}
         If xmlTemplate IsNot Nothing Then
             Dim cntBan As Long = 0
             For i As Integer = 0 To xmlTemplate.Count - 1
-                If xmlTemplate(i).ServiceName = "facebook" Then
+                If xmlTemplate(i).ServiceName = _ServiceName Then
                     ReDim Preserve banList(cntBan)
                     banList(cntBan) = xmlTemplate(i).SettingName
                     cntBan += 1
@@ -294,7 +293,7 @@ Public Class frmTemplate
         Dim cntBan As Long = 0
         If xmlTemplate IsNot Nothing Then
             For i As Integer = 0 To xmlTemplate.Count - 1
-                If xmlTemplate(i).ServiceName = "facebook" Then
+                If xmlTemplate(i).ServiceName = _ServiceName Then
                     ReDim Preserve banList(cntBan)
                     banList(cntBan) = xmlTemplate(i).SettingName
                     cntBan += 1
@@ -365,9 +364,9 @@ Public Class frmTemplate
         If xmlTemplate IsNot Nothing Then
 
             For i As Integer = 0 To xmlTemplate.Count - 1
-                If xmlTemplate(i).ServiceName = "facebook" Then
-                    ReDim Preserve banList(i)
-                    banList(i) = xmlTemplate(i).SettingName
+                If xmlTemplate(i).ServiceName = _ServiceName Then
+                    ReDim Preserve banList(cntBan)
+                    banList(cntBan) = xmlTemplate(i).SettingName
                     cntBan += 1
                 End If
             Next
@@ -497,11 +496,12 @@ Public Class frmTemplate
                     Else
                         ' A multi-line snippet is read as opening line, per-line pattern and
                         ' closing line (spl(0), spl(1), spl(2)), so it needs at least three lines.
-                        ' Each non-empty selected line is put into the pattern in place of "test".
+                        ' Each non-empty selected line, without its line end, is put into the pattern in
+                        ' place of "test".
                         ' The pieces are joined with LF rather than CRLF.
                         Dim spl As String() = Split(strs(0), vbCrLf)
                         Dim str As String = spl(0) & vbLf
-                        For Each line As String In Split(txtHonbun.SelectedText, vbLf)
+                        For Each line As String In Split(Replace(txtHonbun.SelectedText, vbCr, ""), vbLf)
 
                             If String.IsNullOrEmpty(line) = False Then
                                 str &= spl(1).Replace("test", line) & vbLf
@@ -569,7 +569,7 @@ Public Class frmTemplate
                     Else
                         Dim spl As String() = Split(strs(0), vbCrLf)
                         Dim str As String = spl(0) & vbLf
-                        For Each line As String In Split(txtHonbun.SelectedText, vbLf)
+                        For Each line As String In Split(Replace(txtHonbun.SelectedText, vbCr, ""), vbLf)
 
                             If String.IsNullOrEmpty(line) = False Then
                                 str &= spl(1).Replace("test", line) & vbLf
@@ -601,7 +601,7 @@ Public Class frmTemplate
         ' An empty box needs no prompt. Clearing changes only the box; the store changes on Save.
         If String.IsNullOrEmpty(txtHonbun.Text) Then Exit Sub
 
-        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "クリアします") = MsgBoxResult.Yes Then
+        If MsgBox("クリアします。よろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "クリアします") = MsgBoxResult.Yes Then
             txtHonbun.Text = ""
         End If
 

@@ -23,11 +23,13 @@ Public Class XMLData
     ''' <remarks></remarks>
     Shared Function NewTempWriter(ByVal ServName As String, _
                                   Optional ByVal SettingName As String = "新しい設定") As Boolean
-        ' A missing file and one that fails to deserialize both read as Nothing, so a new template
-        ' then replaces the whole file with a one-item list.
+        ' A missing file and one that fails to deserialize both read as Nothing. Only a missing
+        ' file is started as a one-item list; one that is there but can't be read is kept.
         Dim clist() As XMLTemplate = TempReader()
         Try
-            If clist Is Nothing Then
+            If clist Is Nothing And System.IO.File.Exists(frmFbMain.DirName & "snsTemplate.xml") Then
+                Return False
+            ElseIf clist Is Nothing Then
                 ReDim clist(0)
                 clist(0) = New XMLTemplate
                 clist(0).SettingName = SettingName

@@ -96,7 +96,11 @@ Public Class AccountTests
     <Fact>
     Public Sub PostTargetListsAdministeredPagesAndTheirUploadableAlbums()
         Fresh()
-        Using form As New ShownMain()
+        Using form As New ShownMain(), dialogs As New Dialogs
+            frmFbMain.targetId = "200001"
+            CallPrivate(form, "albumList")
+            Assert.Empty(dialogs.Titles)
+
             CallPrivate(form, "fPagesCreate")
             Assert.Equal({"", "山田不動産", "渋谷賃貸情報"}, form.cmbFPages.Items.Cast(Of Object)().Select(Function(item) item.ToString()))
 

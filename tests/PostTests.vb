@@ -66,6 +66,10 @@ Public Class PostTests
             form.txtPicComment.Text = "外観"
             Click(form, "btnPicPost_Click")
             Assert.Equal({"画像がありません"}, dialogs.Titles)
+
+            form.txtSansho.Text = Folder & "moved.png"
+            Click(form, "btnPicPost_Click")
+            Assert.Equal({"画像がありません", "エラー"}, dialogs.Titles)
         End Using
         Assert.Empty(Rows("photo"))
     End Sub
@@ -137,6 +141,26 @@ Public Class PostTests
                          Function(key) nextStart.GetIni("facebook", key, "0", IniFile)))
         End Using
         Assert.Contains("tempName=物件紹介", IO.File.ReadAllText(IniFile, ShiftJis))
+
+        ' A saved page that is no longer listed starts on the own wall.
+        IO.File.WriteAllText(IniFile, "[facebook]" & vbCrLf & "selectfPage=9" & vbCrLf, ShiftJis)
+        Using nextStart As New StaysOpen(), dialogs As New Dialogs
+            dialogs.OnForm = Sub(dialog) dialog.Close()
+            CallPrivate(nextStart, "frmFbMain_Load", nextStart, EventArgs.Empty)
+            Assert.Equal(0, nextStart.cmbFPages.SelectedIndex)
+        End Using
     End Sub
+
+    ''' <summary>
+    ''' Started from the test runner the main form finds no data file and closes; this one stays.
+    ''' </summary>
+    Private Class StaysOpen
+        Inherits ShownMain
+
+        Protected Overrides Sub OnFormClosing(ByVal e As FormClosingEventArgs)
+            e.Cancel = True
+        End Sub
+
+    End Class
 
 End Class

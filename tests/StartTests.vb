@@ -58,9 +58,15 @@ Public Class StartTests
             IO.File.Move(target, source)
             BlogXMLWrite.XMLWriter({New XMLDatablg With {.SettingName = "店舗"}})
             CallPrivate(form, "MergeSettings", source, target, True)
+            Assert.Equal({"店舗", "店舗コピー(1)", "店舗コピー(2)"}, BlogXMLWrite.XMLReader().Select(Function(s) s.SettingName))
+            Assert.False(IO.File.Exists(source))
+
+            IO.File.Copy(target, source)
+            IO.File.WriteAllText(target, "")
+            CallPrivate(form, "MergeSettings", source, target, True)
         End Using
 
-        Assert.Equal({"店舗", "店舗コピー(1)", "店舗コピー(2)"}, BlogXMLWrite.XMLReader().Select(Function(s) s.SettingName))
+        Assert.Equal(3, BlogXMLWrite.XMLReader().Length)
         Assert.False(IO.File.Exists(source))
     End Sub
 

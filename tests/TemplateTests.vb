@@ -9,12 +9,12 @@ Public Class TemplateTests
     Public Sub TemplateEditorChangesTheTemplateFile()
         Fresh()
         WriteTemplates("A", "facebook", "a", "B", "facebook", "b", "X", "blog", "x")
-        Dim names As New Queue(Of String)({"C", "A2", "Z"})
+        Dim names As New Queue(Of String)({"C", "A2", "Z", "D", "X"})
         Using editor As New frmTemplate, dialogs As New Dialogs
             dialogs.OnForm = Sub(form)
                                  Dim box As frmEditBox = DirectCast(form, frmEditBox)
                                  box.txtInput.Text = names.Dequeue()
-                                 Click(box, "btnOK_Click")
+                                 Click(box, If(box.btnOK.Enabled, "btnOK_Click", "btnCancel_Click"))
                              End Sub
             editor.Items = New NameValueCollection
             editor.ServiceName = "facebook"
@@ -39,11 +39,20 @@ Public Class TemplateTests
             dialogs.Answer = DialogResult.Yes
             editor.lstTemplateName.SelectedIndex = 2
             Click(editor, "btnDel_Click")
+            Assert.Equal({"B", "A", "X", "C"}, TemplateNames())
+            Assert.Equal("新しい本文", XMLData.TempReader()(0).Tempcontent)
 
-            Assert.Equal({"作成完了", "保存完了", "削除確認"}, dialogs.Titles)
+            Dim store As String = File.ReadAllText(Folder & "snsTemplate.xml")
+            File.WriteAllText(Folder & "snsTemplate.xml", store.Replace("</ArrayOfXMLTemplate>", ""))
+            Click(editor, "btnNew_Click")
+            Assert.Equal({"作成完了", "保存完了", "削除確認", "新規作成失敗"}, dialogs.Titles)
+            File.WriteAllText(Folder & "snsTemplate.xml", store)
+
+            editor.ServiceName = "blog"
+            CallPrivate(editor, "startUp")
+            Click(editor, "btnNew_Click")
         End Using
         Assert.Equal({"B", "A", "X", "C"}, TemplateNames())
-        Assert.Equal("新しい本文", XMLData.TempReader()(0).Tempcontent)
     End Sub
 
     <Fact>
@@ -65,6 +74,10 @@ Public Class TemplateTests
 
             box.txtInput.Text = ""
             Assert.False(box.btnOK.Enabled)
+
+            box.banCharSet = {"/"c}
+            box.txtInput.Text = "内覧/会"
+            Assert.Equal("内覧会", box.txtInput.Text)
         End Using
     End Sub
 
