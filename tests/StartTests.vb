@@ -66,7 +66,7 @@ Public Class StartTests
             CallPrivate(form, "MergeSettings", source, target, True)
         End Using
 
-        Assert.Equal(3, BlogXMLWrite.XMLReader().Length)
+        Assert.Equal({"店舗", "店舗コピー(1)", "店舗コピー(2)"}, BlogXMLWrite.XMLReader().Select(Function(s) s.SettingName))
         Assert.False(IO.File.Exists(source))
     End Sub
 

@@ -42,11 +42,11 @@ Public Class TemplateTests
             Assert.Equal({"B", "A", "X", "C"}, TemplateNames())
             Assert.Equal("新しい本文", XMLData.TempReader()(0).Tempcontent)
 
-            Dim store As String = File.ReadAllText(Folder & "snsTemplate.xml")
-            File.WriteAllText(Folder & "snsTemplate.xml", store.Replace("</ArrayOfXMLTemplate>", ""))
+            Dim store As String = IO.File.ReadAllText(Folder & "snsTemplate.xml")
+            IO.File.WriteAllText(Folder & "snsTemplate.xml", store.Replace("</ArrayOfXMLTemplate>", ""))
             Click(editor, "btnNew_Click")
             Assert.Equal({"作成完了", "保存完了", "削除確認", "新規作成失敗"}, dialogs.Titles)
-            File.WriteAllText(Folder & "snsTemplate.xml", store)
+            IO.File.WriteAllText(Folder & "snsTemplate.xml", store)
 
             editor.ServiceName = "blog"
             CallPrivate(editor, "startUp")
