@@ -36,8 +36,8 @@ Public Class frmChoice
                 strImg = _value(idx)(1).ToString
                 Dim myWc As New WebClient()
                 ' Any failed icon download ends the loop, leaving only the pages listed so far.
-                Dim img As Stream = myWc.OpenRead(strImg)
-                Dim bmp As Image = Image.FromStream(img)
+                Dim imgStream As Stream = myWc.OpenRead(strImg)
+                Dim bmp As Image = Image.FromStream(imgStream)
                 imlFPage.Images.Add(bmp)
 
                 ReDim Preserve idStr(idx)
@@ -48,7 +48,7 @@ Public Class frmChoice
                 lsvFPage.Items.Add(_value(idx)(0).ToString, idx)
                 lsvFPage.Items(idx).ToolTipText = _value(idx)(0) & vbNewLine & "いいね！：" & _value(idx)(2) & vbNewLine & "PageType：" & _value(idx)(3)
                 bmp.Dispose()
-                img.Close()
+                imgStream.Close()
                 myWc.Dispose()
             Next
 

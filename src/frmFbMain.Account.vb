@@ -20,8 +20,8 @@ Partial Public Class frmFbMain
         'アプリケーション認証
         'ログアウト時ブラウザーのキャンセル処理
         If (Control.ModifierKeys And Keys.Shift) = Keys.Shift And (Control.ModifierKeys And Keys.Control) = Keys.Control Then
-            Dim save As New frmFbLoginDialog
-            With save
+            Dim logoutDialog As New frmFbLoginDialog
+            With logoutDialog
                 .strAppID = mAppid
                 .strPermissions = mPermissions
                 .bolLogout = True
@@ -64,7 +64,7 @@ Partial Public Class frmFbMain
                 ElseIf tbcPersonal.SelectedIndex = 1 Then
                     GetFriendListPic()
                 ElseIf tbcPersonal.SelectedIndex = 2 Then
-                    GetStreamList1()
+                    GetStreamList()
                 End If
             Else
                 ' A failed sign-in clears the token, so the empty-token checks stop later queries.
@@ -126,99 +126,99 @@ Partial Public Class frmFbMain
         End If
 
         'Graph API1の読込（Query言語）
-        Dim me_info As String
+        Dim fql As String
         ' Row values are read by position, so they follow this SELECT order: 0 name, 1 sex, 2
         ' hometown_location, 3 first_name, 4 current_location, 5 interests, 6 work_history, 7
         ' about_me, 8 pic_big, 9 uid. Reordering or inserting columns shifts every index below.
-        me_info = String.Format("SELECT name,sex,hometown_location,first_name,current_location,interests,work_history,about_me,pic_big,uid FROM user where uid = {0};", gUid)
+        fql = String.Format("SELECT name,sex,hometown_location,first_name,current_location,interests,work_history,about_me,pic_big,uid FROM user where uid = {0};", gUid)
         Dim cli As FacebookClient = New FacebookClient(token)
 
         Try
-            Dim av As IList(Of Object) = DirectCast(cli.Query(me_info), IList(Of Object))
+            Dim rows As IList(Of Object) = DirectCast(cli.Query(fql), IList(Of Object))
 
-            If String.IsNullOrEmpty(av(0)(0)) Then
+            If String.IsNullOrEmpty(rows(0)(0)) Then
                 txtUserName.Text = ""
             Else
-                txtUserName.Text = av(0)(0).ToString().Trim()
+                txtUserName.Text = rows(0)(0).ToString().Trim()
             End If
 
-            If String.IsNullOrEmpty(av(0)(1)) Then
+            If String.IsNullOrEmpty(rows(0)(1)) Then
                 txtSei.Text = "設定なし"
             Else
                 ' Any value other than "male" is shown as female.
-                If av(0)(1).ToString.Trim = "male" Then 'facebook連携は男性は"male"で返す（"男"はNG）
+                If rows(0)(1).ToString.Trim = "male" Then 'facebook連携は男性は"male"で返す（"男"はNG）
                     txtSei.Text = "男性"
                 Else
                     txtSei.Text = "女性" 'facebook連携は女性は"female"で返す（"女"はNG）
                 End If
             End If
 
-            If av(0)(2) Is Nothing Then
+            If rows(0)(2) Is Nothing Then
                 txtBirth.Text = "設定なし"
             Else
                 Try
                     ' iRep is the comma count of the value's text, used as an index into the
                     ' value. For example, "a,b,c" has 2 commas, so entry 2, the last of three, is
                     ' shown. Any failure falls back to "設定なし".
-                    Dim iRep As Integer = av(0)(2).ToString.Length - Replace(av(0)(2).ToString, ",", "").Length
-                    If String.IsNullOrEmpty(av(0)(2)(iRep)) Then
+                    Dim iRep As Integer = rows(0)(2).ToString.Length - Replace(rows(0)(2).ToString, ",", "").Length
+                    If String.IsNullOrEmpty(rows(0)(2)(iRep)) Then
                         txtBirth.Text = "設定なし"
                     Else
-                        txtBirth.Text = av(0)(2)(iRep).ToString.Trim()
+                        txtBirth.Text = rows(0)(2)(iRep).ToString.Trim()
                     End If
                 Catch ex As Exception
                     txtBirth.Text = "設定なし"
                 End Try
             End If
 
-            If av(0)(4) Is Nothing Then
+            If rows(0)(4) Is Nothing Then
                 txtAddress.Text = "設定なし"
             Else
                 Try
-                    Dim iRep As Integer = av(0)(4).ToString.Length - Replace(av(0)(4).ToString, ",", "").Length
-                    If String.IsNullOrEmpty(av(0)(4)(iRep)) Then
+                    Dim iRep As Integer = rows(0)(4).ToString.Length - Replace(rows(0)(4).ToString, ",", "").Length
+                    If String.IsNullOrEmpty(rows(0)(4)(iRep)) Then
                         txtAddress.Text = "設定なし"
                     Else
-                        txtAddress.Text = av(0)(4)(iRep).ToString.Trim()
+                        txtAddress.Text = rows(0)(4)(iRep).ToString.Trim()
                     End If
                 Catch ex As Exception
                     txtAddress.Text = "設定なし"
                 End Try
             End If
 
-            If String.IsNullOrEmpty(av(0)(5)) Then
+            If String.IsNullOrEmpty(rows(0)(5)) Then
                 txtInterest.Text = "設定なし"
             Else
-                txtInterest.Text = av(0)(5).ToString.Trim()
+                txtInterest.Text = rows(0)(5).ToString.Trim()
             End If
 
-            If av(0)(6) Is Nothing Then
+            If rows(0)(6) Is Nothing Then
                 txtJob.Text = "設定なし"
             Else
                 ' An empty work history shows "設定なし". Otherwise field 1 of the first entry is
                 ' shown.
-                If av(0)(6).count < 1 Then
+                If rows(0)(6).count < 1 Then
                     txtJob.Text = "設定なし"
                 Else
-                    txtJob.Text = av(0)(6)(0)(1).ToString().Trim()
+                    txtJob.Text = rows(0)(6)(0)(1).ToString().Trim()
                 End If
             End If
 
-            If String.IsNullOrEmpty(av(0)(7)) Then
+            If String.IsNullOrEmpty(rows(0)(7)) Then
                 txtJico.Text = "設定なし"
             Else
-                txtJico.Text = av(0)(7).ToString.Trim()
+                txtJico.Text = rows(0)(7).ToString.Trim()
             End If
             ' With no picture URL, Load() takes its source from the PictureBox's ImageLocation.
-            If String.IsNullOrEmpty(av(0)(8)) Then
+            If String.IsNullOrEmpty(rows(0)(8)) Then
                 pcbPersonal.Load()
             Else
-                pcbPersonal.Load(av(0)(8).ToString.Trim())
+                pcbPersonal.Load(rows(0)(8).ToString.Trim())
             End If
             llbProfile.Text = "詳細プロフィールを見る"
             ' After the first load, gUid holds the uid the query returned, so later queries use
             ' that uid instead of "me()".
-            gUid = av(0)(9)
+            gUid = rows(0)(9)
 
         Catch ex As Exception
             MsgBox("エラーが発生しました。" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
@@ -234,16 +234,16 @@ Partial Public Class frmFbMain
         End If
 
         'Graph API1の読込（Query言語）
-        Dim me_info As String
+        Dim fql As String
         ' This always lists the signed-in user's friends, whatever gUid holds.
-        me_info = String.Format("SELECT name,pic_square,uid FROM user WHERE uid IN (SELECT uid2 FROM friend WHERE uid1={0})", "me()")
+        fql = String.Format("SELECT name,pic_square,uid FROM user WHERE uid IN (SELECT uid2 FROM friend WHERE uid1={0})", "me()")
 
         Dim cli As FacebookClient = New FacebookClient(token)
-        Dim av As Object = Nothing
+        Dim rows As Object = Nothing
         Try
             ' Graph API errors are shown and logged. Other errors are only logged. Either way the
             ' list is left untouched.
-            av = DirectCast(cli.Query(me_info), IList(Of Object))
+            rows = DirectCast(cli.Query(fql), IList(Of Object))
         Catch ex As FacebookApiException
             MsgBox("エラーが発生しました。" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "エラー")
             cLogger.errLog(DirName, ex.StackTrace)
@@ -271,10 +271,10 @@ Partial Public Class frmFbMain
 
             Dim i As Integer
             ' Each row adds one image and then one item that points to it by index i.
-            For i = 0 To av.Count() - 1
+            For i = 0 To rows.Count() - 1
 
-                Dim r = av(i)
-                url = av(i)(1).ToString
+                Dim r = rows(i)
+                url = rows(i)(1).ToString
 
                 Try
                     'データを取得する
@@ -289,7 +289,7 @@ Partial Public Class frmFbMain
                     cLogger.errLog(DirName, ex.StackTrace)
                 End Try
                 'イメージを表示する
-                lsvFriends.Items.Add(av(i)(0).ToString(), i)
+                lsvFriends.Items.Add(rows(i)(0).ToString(), i)
 
                 r = Nothing
             Next
@@ -300,23 +300,23 @@ Partial Public Class frmFbMain
     End Sub
 
     'Streamリストの取得
-    Private Sub GetStreamList1()
+    Private Sub GetStreamList()
         If String.IsNullOrEmpty(token) Then
             MsgBox("認証設定がありません。" & vbCrLf & "ログインボタンを押して認証してください。", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "認証設定なし")
             Exit Sub
         End If
 
         'Graph API2の読込（Query言語）
-        Dim me_info As String
+        Dim fql As String
 
 
         ' post_id is selected but never copied into the table. Indexes 0 to 2 map to created_time,
         ' actor_id and message.
-        me_info = String.Format("SELECT created_time,actor_id,message,post_id FROM stream WHERE source_id IN(SELECT target_id FROM connection WHERE source_id={0} AND is_following=1 AND target_type='USER')", "me()")
+        fql = String.Format("SELECT created_time,actor_id,message,post_id FROM stream WHERE source_id IN(SELECT target_id FROM connection WHERE source_id={0} AND is_following=1 AND target_type='USER')", "me()")
         Dim cli As FacebookClient = New FacebookClient(token)
 
         Try
-            Dim av As IList(Of Object) = DirectCast(cli.Query(me_info), IList(Of Object))
+            Dim rows As IList(Of Object) = DirectCast(cli.Query(fql), IList(Of Object))
             Dim dt As DataTable
             Dim drT As DataRow
             dt = New DataTable
@@ -328,11 +328,11 @@ Partial Public Class frmFbMain
                 Dim i As Integer
 
                 ' An empty result binds an empty table, which clears the grid.
-                For i = 0 To av.Count() - 1
+                For i = 0 To rows.Count() - 1
                     drT = dt.NewRow()
-                    drT(0) = av(i)(0).ToString
-                    drT(1) = av(i)(1).ToString
-                    drT(2) = av(i)(2).ToString
+                    drT(0) = rows(i)(0).ToString
+                    drT(1) = rows(i)(1).ToString
+                    drT(2) = rows(i)(2).ToString
                     dt.Rows.Add(drT)
                 Next
                 dgvWall.DataSource = dt

@@ -67,19 +67,19 @@ Partial Public Class frmFbMain
                     query = String.Format("SELECT name,page_id,checkins FROM page WHERE page_id IN(SELECT page_id FROM page_fan WHERE uid=me())")
                     result = CType(fb.Query(query), IList(Of Object))
 
-                    Dim cnt As Boolean = False
+                    Dim listed As Boolean = False
                     For i As Integer = 0 To result.Count - 1
                         With result(i)
-                            cnt = False
+                            listed = False
                             For n As Integer = 0 To cmbFPages.Items.Count - 1
                                 ' Skips fan pages already listed by page id, so a page both
                                 ' managed and followed stays as an admin entry. The blank entry's
                                 ' empty Number never matches a real id.
                                 If result(i)(1) = (CType(cmbFPages.Items(n), ListItem)).Number Then
-                                    cnt = True
+                                    listed = True
                                 End If
                             Next
-                            If cnt = False Then
+                            If listed = False Then
                                 ' Fan entries are flagged so that fPagesChg keeps album creation
                                 ' disabled for them.
                                 cmbFPages.Items.Add(New ListItem(result(i)(0).ToString, result(i)(1).ToString, True))

@@ -9,9 +9,9 @@ Partial Public Class frmFbMain
     ''' 全ての行の画像を取得します
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub GetImageGet()
+    Private Sub GetWallImages()
         Dim webClients As System.Net.WebClient()
-        Dim htmlString As String = String.Empty '結果を取得する
+        Dim picUrl As String = String.Empty '結果を取得する
         webClients = Nothing
         ' A single Try covers the whole loop, so a failure on one row leaves that row and all
         ' later rows without image or name.
@@ -30,13 +30,13 @@ Partial Public Class frmFbMain
 
                 If _Query.Count > 0 Then
                     ' The fields are indexed in SELECT order: 1 is pic (the image URL), 0 is name.
-                    htmlString = _Query(0)(1).ToString.Trim
+                    picUrl = _Query(0)(1).ToString.Trim
 
                     webClients(idx) = New System.Net.WebClient()
                     ' The grid gets a copy, so the client, the stream and the picture read from it
                     ' are released here, on an error too.
                     Using webClients(idx)
-                        Using _str As Stream = webClients(idx).OpenRead(htmlString), _Bit As New Bitmap(_str)
+                        Using _str As Stream = webClients(idx).OpenRead(picUrl), _Bit As New Bitmap(_str)
                             dgvWall("columnImage", idx).Value = New Bitmap(_Bit)
                         End Using
                     End Using
@@ -500,10 +500,10 @@ Partial Public Class frmFbMain
 
         Dim _fbClient As Facebook.FacebookClient
         Dim _c As New Dictionary(Of String, Object)
-        Dim uuid, albumID As Object
+        Dim uploadParams, albumID As Object
         Dim _Result As Object
 
-        Dim cbID As ListItem
+        Dim albumItem As ListItem
 
         mdObj = New Facebook.FacebookMediaObject
         With mdObj
@@ -532,12 +532,12 @@ Partial Public Class frmFbMain
             'まず既存、無ければ新規アルバムを取得
             _fbClient = New Facebook.FacebookClient(frmFbMain.token)
 
-            cbID = cmbAlbum.Items(cmbAlbum.SelectedIndex)
+            albumItem = cmbAlbum.Items(cmbAlbum.SelectedIndex)
             ' An empty Number in the selected album entry means there is no existing album. A
             ' "Wall Photos" album is created and its id, taken from the first element of the
             ' reply, is used for the upload.
-            If Not String.IsNullOrEmpty(cbID.Number) Then
-                uuid = New Dictionary(Of String, Object) From _
+            If Not String.IsNullOrEmpty(albumItem.Number) Then
+                uploadParams = New Dictionary(Of String, Object) From _
                     {{"method", "facebook.photos.upload"}, _
                      {"caption", Me.txtPicComment.Text}, _
                      {"source", mdObj}, _
@@ -545,7 +545,7 @@ Partial Public Class frmFbMain
                     {"uid", CLng(frmFbMain.targetId)}}
 
 
-                albumID = _fbClient.Post(uuid)
+                albumID = _fbClient.Post(uploadParams)
 
             Else
                 _c = New Dictionary(Of String, Object) From _

@@ -69,7 +69,7 @@ Partial Public Class frmFbMain
         End If
     End Sub
 
-#Region "picutureTab"
+#Region "pictureTab"
     Private Sub btnSansho_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSansho.Click
         Dim ofd As New OpenFileDialog
 

@@ -60,41 +60,41 @@ Public Class frmTemplate
     'フォームの最初の動き
     Private Sub frmTemplate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim hoge As Integer
+        Dim iniValue As Integer
         '    'Iniファイルから読み込み
-        hoge = frmFbMain.GetIni("facebook", "TempHeight", Me.Height, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
+        iniValue = frmFbMain.GetIni("facebook", "TempHeight", Me.Height, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
         ' Negative stored values are raised to 0. Windows Forms raises a height or width below
         ' MinimumSize (855 x 488) to that size, so 0 gives the minimum window.
-        If hoge < 0 Then
+        If iniValue < 0 Then
             Me.Height = 0
         Else
-            Me.Height = hoge
+            Me.Height = iniValue
         End If
 
         '    'Iniファイルから読み込み
-        hoge = frmFbMain.GetIni("facebook", "TempWidth", Me.Width, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
-        If hoge < 0 Then
+        iniValue = frmFbMain.GetIni("facebook", "TempWidth", Me.Width, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
+        If iniValue < 0 Then
             Me.Width = 0
         Else
-            Me.Width = hoge
+            Me.Width = iniValue
         End If
 
 
         '    'Iniファイルから読み込み
-        hoge = frmFbMain.GetIni("facebook", "TempTop", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
-        If hoge < 0 Then
+        iniValue = frmFbMain.GetIni("facebook", "TempTop", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
+        If iniValue < 0 Then
             Me.Top = 0
         Else
-            Me.Top = hoge
+            Me.Top = iniValue
         End If
 
 
         '    'Iniファイルから読み込み
-        hoge = frmFbMain.GetIni("facebook", "TempLeft", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
-        If hoge < 0 Then
+        iniValue = frmFbMain.GetIni("facebook", "TempLeft", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
+        If iniValue < 0 Then
             Me.Left = 0
         Else
-            Me.Left = hoge
+            Me.Left = iniValue
         End If
 
         SplitContainer1.SplitterDistance = frmFbMain.GetIni("facebook", "Border", 0, frmFbMain.DirName & System.Environment.MachineName & "-" & System.Environment.UserName & "sns.ini")
@@ -462,20 +462,20 @@ Public Class frmTemplate
 
             If lstTemplateItem.SelectedIndex >= 0 Then
 
-                Dim int As Integer = txtHonbun.SelectionStart
+                Dim caret As Integer = txtHonbun.SelectionStart
                 ' A field is inserted at the caret as "[[ %name% ]]" without removing any
                 ' selection. For item X the text is "[[ %X% ]]".
                 Dim str As String = "[[ %" & CStr(lstTemplateItem.SelectedItem) & "% ]]"
 
-                txtHonbun.Text = txtHonbun.Text.Substring(0, int) & str & txtHonbun.Text.Substring(int, txtHonbun.Text.Length - int)
+                txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & str & txtHonbun.Text.Substring(caret, txtHonbun.Text.Length - caret)
 
                 txtHonbun.Focus()
                 ' Setting Text resets the caret, so it is moved to just after the inserted text.
-                txtHonbun.Select(int + str.Length, 0)
+                txtHonbun.Select(caret + str.Length, 0)
 
             ElseIf lstHtmlTag.SelectedIndex >= 0 Then
 
-                Dim int As Integer = txtHonbun.SelectionStart
+                Dim caret As Integer = txtHonbun.SelectionStart
                 Dim strs() As String = _Tags.GetValues(CStr(lstHtmlTag.SelectedItem))
                 ' A snippet without CRLF is one line. "test" in it is replaced by the selected
                 ' text, and the result takes the selection's place. Example: "<b>test</b>" with
@@ -484,15 +484,15 @@ Public Class frmTemplate
                     'replace(置き換え元,置き換え先)
                     Dim str As String = strs(0).Replace("test", txtHonbun.SelectedText)
 
-                    txtHonbun.Text = txtHonbun.Text.Substring(0, int) & str & txtHonbun.Text.Substring(int + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - int - txtHonbun.SelectedText.Length)
+                    txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & str & txtHonbun.Text.Substring(caret + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - caret - txtHonbun.SelectedText.Length)
 
                     txtHonbun.Focus()
-                    txtHonbun.Select(int + str.Length, 0)
+                    txtHonbun.Select(caret + str.Length, 0)
                 Else
                     ' With nothing selected, the whole snippet goes in at the caret with "test"
                     ' removed.
                     If txtHonbun.SelectedText.Length <= 0 Then
-                        txtHonbun.Text = txtHonbun.Text.Substring(0, int) & strs(0).Replace("test", "") & txtHonbun.Text.Substring(int, txtHonbun.Text.Length - int)
+                        txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & strs(0).Replace("test", "") & txtHonbun.Text.Substring(caret, txtHonbun.Text.Length - caret)
                     Else
                         ' A multi-line snippet is read as opening line, per-line pattern and
                         ' closing line (spl(0), spl(1), spl(2)), so it needs at least three lines.
@@ -511,7 +511,7 @@ Public Class frmTemplate
 
                         str &= spl(2) & vbLf
 
-                        txtHonbun.Text = txtHonbun.Text.Substring(0, int) & str & txtHonbun.Text.Substring(int + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - int - txtHonbun.SelectedText.Length)
+                        txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & str & txtHonbun.Text.Substring(caret + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - caret - txtHonbun.SelectedText.Length)
                     End If
 
 
@@ -543,29 +543,29 @@ Public Class frmTemplate
 
             If lstTemplateItem.SelectedIndex >= 0 Then
 
-                Dim int As Integer = txtHonbun.SelectionStart
+                Dim caret As Integer = txtHonbun.SelectionStart
                 Dim str As String = "[[ %" & CStr(lstTemplateItem.SelectedItem) & "% ]]"
 
-                txtHonbun.Text = txtHonbun.Text.Substring(0, int) & str & txtHonbun.Text.Substring(int, txtHonbun.Text.Length - int)
+                txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & str & txtHonbun.Text.Substring(caret, txtHonbun.Text.Length - caret)
 
                 txtHonbun.Focus()
-                txtHonbun.Select(int + str.Length, 0)
+                txtHonbun.Select(caret + str.Length, 0)
 
             ElseIf lstHtmlTag.SelectedIndex >= 0 Then
 
-                Dim int As Integer = txtHonbun.SelectionStart
+                Dim caret As Integer = txtHonbun.SelectionStart
                 Dim strs() As String = _Tags.GetValues(CStr(lstHtmlTag.SelectedItem))
                 If strs(0).IndexOf(vbCrLf) < 0 Then
                     'replace(置き換え元,置き換え先)
                     Dim str As String = strs(0).Replace("test", txtHonbun.SelectedText)
 
-                    txtHonbun.Text = txtHonbun.Text.Substring(0, int) & str & txtHonbun.Text.Substring(int + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - int - txtHonbun.SelectedText.Length)
+                    txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & str & txtHonbun.Text.Substring(caret + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - caret - txtHonbun.SelectedText.Length)
 
                     txtHonbun.Focus()
-                    txtHonbun.Select(int + str.Length, 0)
+                    txtHonbun.Select(caret + str.Length, 0)
                 Else
                     If txtHonbun.SelectedText.Length <= 0 Then
-                        txtHonbun.Text = txtHonbun.Text.Substring(0, int) & strs(0).Replace("test", "") & txtHonbun.Text.Substring(int, txtHonbun.Text.Length - int)
+                        txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & strs(0).Replace("test", "") & txtHonbun.Text.Substring(caret, txtHonbun.Text.Length - caret)
                     Else
                         Dim spl As String() = Split(strs(0), vbCrLf)
                         Dim str As String = spl(0) & vbLf
@@ -579,7 +579,7 @@ Public Class frmTemplate
 
                         str &= spl(2) & vbLf
 
-                        txtHonbun.Text = txtHonbun.Text.Substring(0, int) & str & txtHonbun.Text.Substring(int + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - int - txtHonbun.SelectedText.Length)
+                        txtHonbun.Text = txtHonbun.Text.Substring(0, caret) & str & txtHonbun.Text.Substring(caret + txtHonbun.SelectedText.Length, txtHonbun.Text.Length - caret - txtHonbun.SelectedText.Length)
                     End If
 
 
@@ -614,7 +614,7 @@ Public Class frmTemplate
         Dim honbunStr As String = txtHonbun.Text
 
         Dim xml() As XMLTemplate = XMLData.TempReader()
-        Dim targtIndex As Integer = 0
+        Dim targetIndex As Integer = 0
         Dim tmpXml As New XMLTemplate
         Dim PreSubTitleName As String = CStr(lstTemplateName.Items(lstTemplateName.SelectedIndex))
 
@@ -631,11 +631,11 @@ Public Class frmTemplate
                 ' and slot 1, i=2 gives [A, C, B].
                 For i As Integer = 0 To xml.Length - 1
                     If xml(i).ServiceName = _ServiceName And xml(i).SettingName = CStr(lstTemplateName.Items(lstTemplateName.SelectedIndex)) Then
-                        xml(targtIndex) = xml(i)
+                        xml(targetIndex) = xml(i)
                         xml(i) = tmpXml
                     ElseIf xml(i).ServiceName = _ServiceName And xml(i).SettingName = CStr(lstTemplateName.Items(lstTemplateName.SelectedIndex - 1)) Then
                         tmpXml = xml(i)
-                        targtIndex = i
+                        targetIndex = i
                     End If
                 Next
 
@@ -669,7 +669,7 @@ Public Class frmTemplate
         Dim honbunStr As String = txtHonbun.Text
 
         Dim xml() As XMLTemplate = XMLData.TempReader()
-        Dim targtIndex As Integer = 0
+        Dim targetIndex As Integer = 0
         Dim tmpXml As New XMLTemplate
         Dim PreSubTitleName As String = CStr(lstTemplateName.Items(lstTemplateName.SelectedIndex))
 
@@ -684,9 +684,9 @@ Public Class frmTemplate
                 For i As Integer = 0 To xml.Length - 1
                     If xml(i).ServiceName = _ServiceName And xml(i).SettingName = CStr(lstTemplateName.Items(lstTemplateName.SelectedIndex)) Then
                         tmpXml = xml(i)
-                        targtIndex = i
+                        targetIndex = i
                     ElseIf xml(i).ServiceName = _ServiceName And xml(i).SettingName = CStr(lstTemplateName.Items(lstTemplateName.SelectedIndex + 1)) Then
-                        xml(targtIndex) = xml(i)
+                        xml(targetIndex) = xml(i)
                         xml(i) = tmpXml
                     End If
                 Next
