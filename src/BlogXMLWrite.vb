@@ -116,7 +116,6 @@ Public Class BlogXMLWrite
                 ' Using closes the file when Deserialize throws too.
                 Using reader As New FileStream(filename, FileMode.Open)
                     Dim cls As XMLDatablg()
-                    Dim new_switch As Boolean = False
 
                     cls = CType(reader_.Deserialize(reader), XMLDatablg())
                     reader.Close()
@@ -126,7 +125,6 @@ Public Class BlogXMLWrite
             Else
                 Using reader As New FileStream(filePath, FileMode.Open)
                     Dim cls As XMLDatablg()
-                    Dim new_switch As Boolean = False
 
                     cls = CType(reader_.Deserialize(reader), XMLDatablg())
                     reader.Close()
@@ -172,7 +170,6 @@ Public Class BlogXMLWrite
                 Dim reader As New FileStream(Tempfilename, FileMode.Open)
                 Try
                     Dim cls As XMLTemplate()
-                    Dim new_switch As Boolean = False
                     cls = CType(reader_.Deserialize(reader), XMLTemplate())
                     reader.Close()
                     Return cls
@@ -186,7 +183,6 @@ Public Class BlogXMLWrite
                 Dim reader As New FileStream(filePath, FileMode.Open)
                 Try
                     Dim cls As XMLTemplate()
-                    Dim new_switch As Boolean = False
 
                     cls = CType(reader_.Deserialize(reader), XMLTemplate())
                     reader.Close()

@@ -11,7 +11,6 @@ Public Class clsDataCreate
             sLineData = objStreamReader.ReadToEnd
             Call objStreamReader.Close()
 
-            IO.File.Exists(FilePath)
             '起動用データーを削除
             IO.File.Delete(FilePath)
 

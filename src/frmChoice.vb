@@ -13,7 +13,7 @@ Public Class frmChoice
 
     Private Sub fPageRoad()
 
-        Dim _query = String.Format("SELECT name,pic_square,fan_count,type,page_id FROM page WHERE page_id IN(SELECT page_id FROM page_admin WHERE uid=me())")
+        Dim _query = "SELECT name,pic_square,fan_count,type,page_id FROM page WHERE page_id IN(SELECT page_id FROM page_admin WHERE uid=me())"
         Dim _fb As Facebook.FacebookClient = New Facebook.FacebookClient(frmFbMain.token)
 
         Dim _value = Nothing

@@ -33,12 +33,10 @@ Public Class frmFbLoginDialog
         ' Asks for the token itself in the redirect URL, which Navigated then parses.
         parameters.Add("response_type", "token")
         parameters.Add("display", "popup") ' iphone, touch, popup がある
-        Dim strSucessUrl As IDictionary(Of String, Object)
-        strSucessUrl = parameters
 
         'NavigateUrl取得
         Try
-            mNavigateUri = FacebookOAuthClient.GetLoginUrl(strAppID, Nothing, strPermissions, bolLogout, strSucessUrl)
+            mNavigateUri = FacebookOAuthClient.GetLoginUrl(strAppID, Nothing, strPermissions, bolLogout, parameters)
             WebBrowser1.Navigate(mNavigateUri)
         Catch ex As Exception
             MsgBox("エラーが発生しました。" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "エラー")

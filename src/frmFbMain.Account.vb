@@ -93,10 +93,8 @@ Partial Public Class frmFbMain
     'タブクリック
     Private Sub tbcPersonal_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbcPersonal.SelectedIndexChanged
         'プレビュー実行時、表示設定変更
-        Dim iSelNum As Integer
-        iSelNum = tbcPersonal.SelectedIndex
         ' Tabs 5 and 6 trigger no action.
-        Select Case iSelNum
+        Select Case tbcPersonal.SelectedIndex
             Case 0
                 'プレビュー
                 Call GetPersonalInfo()
@@ -273,7 +271,6 @@ Partial Public Class frmFbMain
             ' Each row adds one image and then one item that points to it by index i.
             For i = 0 To rows.Count() - 1
 
-                Dim r = rows(i)
                 url = rows(i)(1).ToString
 
                 Try
@@ -290,8 +287,6 @@ Partial Public Class frmFbMain
                 End Try
                 'イメージを表示する
                 lsvFriends.Items.Add(rows(i)(0).ToString(), i)
-
-                r = Nothing
             Next
         Catch ex As Exception
             cLogger.errLog(DirName, ex.StackTrace)

@@ -40,7 +40,7 @@ Partial Public Class frmFbMain
             '管理者となっているFBページリストを取得
             cmbFPages.Enabled = True
 
-            Dim query As String = String.Format("SELECT name,page_id,checkins FROM page WHERE page_id IN(SELECT page_id FROM page_admin WHERE uid=me())")
+            Dim query As String = "SELECT name,page_id,checkins FROM page WHERE page_id IN(SELECT page_id FROM page_admin WHERE uid=me())"
             Dim fb As Facebook.FacebookClient = New FacebookClient(token)
             Dim result = Nothing
             Try
@@ -50,7 +50,6 @@ Partial Public Class frmFbMain
                 ' added stay listed.
                 cmbFPages.Items.Clear()
 
-                Dim s As String = String.Empty
                 ' The blank first entry has an empty Number. Choosing it empties targetId, which
                 ' disables the album controls in fPagesChg.
                 cmbFPages.Items.Add(New ListItem("", ""))
@@ -64,7 +63,7 @@ Partial Public Class frmFbMain
                 '★ファンページを取得するように変わった(2013/3/26)
                 If Integer.Parse(GetIni("facebook", "pagefanflg", "0", DirName & Environment.MachineName & "-" & Environment.UserName & "sns.ini")) = 1 Then '1は表示
 
-                    query = String.Format("SELECT name,page_id,checkins FROM page WHERE page_id IN(SELECT page_id FROM page_fan WHERE uid=me())")
+                    query = "SELECT name,page_id,checkins FROM page WHERE page_id IN(SELECT page_id FROM page_fan WHERE uid=me())"
                     result = CType(fb.Query(query), IList(Of Object))
 
                     Dim listed As Boolean = False
@@ -147,16 +146,14 @@ Partial Public Class frmFbMain
     Private Sub btnCreate_Click(sender As System.Object, e As System.EventArgs) Handles btnCreate.Click
         '作成
         Try
-            Dim ca As Object
             Dim fb As Facebook.FacebookClient = New FacebookClient(token)
-            Dim d As New Dictionary(Of String, Object)
-            d = New Dictionary(Of String, Object) From {
+            Dim d As New Dictionary(Of String, Object) From {
                 {"method", "photos.createAlbum"},
                 {"name", "aiueko"},
                 {"uid", targetId}
             }
 
-            ca = fb.Post(d)
+            fb.Post(d)
             ' This is reached only if the post succeeds. On failure the panel stays open.
             pnlNewAlbum.Visible = False
 
@@ -172,10 +169,10 @@ Partial Public Class frmFbMain
     ''' <param name="strFilePath">任意のパス</param>
     ''' <returns>末尾に\を付与したパス</returns>
     ''' <remarks></remarks>
-    Public Shared Function FilePathSet(ByVal strFilePath As String) As Object
+    Public Shared Function FilePathSet(ByVal strFilePath As String) As String
         ' Null or empty input returns "". For example, "C:\logs" becomes "C:\logs\", and
         ' "C:\logs\" is returned unchanged.
-        Dim tmp As Object = ""
+        Dim tmp As String = ""
 
         '値があった場合には末尾に\をつけておく
         If String.IsNullOrEmpty(strFilePath) = True Then

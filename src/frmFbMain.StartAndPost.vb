@@ -10,14 +10,10 @@ Partial Public Class frmFbMain
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub GetWallImages()
-        Dim webClients As System.Net.WebClient()
         Dim picUrl As String = String.Empty '結果を取得する
-        webClients = Nothing
         ' A single Try covers the whole loop, so a failure on one row leaves that row and all
         ' later rows without image or name.
         Try
-            ReDim webClients(dgvWall.Rows.Count - 1)
-
             For idx = 0 To dgvWall.Rows.Count - 1
 
                 Dim _MyQuery As String
@@ -32,13 +28,10 @@ Partial Public Class frmFbMain
                     ' The fields are indexed in SELECT order: 1 is pic (the image URL), 0 is name.
                     picUrl = _Query(0)(1).ToString.Trim
 
-                    webClients(idx) = New System.Net.WebClient()
                     ' The grid gets a copy, so the client, the stream and the picture read from it
                     ' are released here, on an error too.
-                    Using webClients(idx)
-                        Using _str As Stream = webClients(idx).OpenRead(picUrl), _Bit As New Bitmap(_str)
-                            dgvWall("columnImage", idx).Value = New Bitmap(_Bit)
-                        End Using
+                    Using webClient As New System.Net.WebClient(), _str As Stream = webClient.OpenRead(picUrl), _Bit As New Bitmap(_str)
+                        dgvWall("columnImage", idx).Value = New Bitmap(_Bit)
                     End Using
                     dgvWall("columnName", idx).Value = _Query(0)(0).ToString.Trim
                 End If
@@ -380,7 +373,7 @@ Partial Public Class frmFbMain
 
     Private Sub btnPostSimple_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPostSimple.Click
         Dim _fbClient As Facebook.FacebookClient
-        Dim _dict As New Dictionary(Of String, Object)
+        Dim _dict As Dictionary(Of String, Object)
         Dim id As String
         Dim _Result As Object
         If String.IsNullOrEmpty(frmFbMain.token) Then
@@ -394,8 +387,6 @@ Partial Public Class frmFbMain
         End If
         Try
             _fbClient = New Facebook.FacebookClient(frmFbMain.token)
-
-            _dict = New Dictionary(Of String, Object)
 
             ' A targetId set means the text is published to that target; otherwise it goes to the
             ' user's own wall.
@@ -422,7 +413,7 @@ Partial Public Class frmFbMain
         Dim mdObj As Facebook.FacebookMediaObject
 
         Dim _fbClient As Facebook.FacebookClient
-        Dim _dict As New Dictionary(Of String, Object)
+        Dim _dict As Dictionary(Of String, Object)
         Dim id As Object
         Dim _Result As Object
         If String.IsNullOrEmpty(frmFbMain.token) Then
@@ -473,8 +464,6 @@ Partial Public Class frmFbMain
             mdObj.SetValue(System.IO.File.ReadAllBytes(txtSansho.Text))
             _fbClient = New Facebook.FacebookClient(frmFbMain.token)
 
-            _dict = New Dictionary(Of String, Object)
-
             _dict = New Dictionary(Of String, Object) From _
                     {{"method", "facebook.photos.upload"}, {"caption", Me.txtPicComment.Text}, {"source", mdObj}}
 
@@ -494,13 +483,11 @@ Partial Public Class frmFbMain
     End Sub
 
     Private Sub fPagePostPic()
-        Dim tempString As String = String.Empty
-
         Dim mdObj As Facebook.FacebookMediaObject
 
         Dim _fbClient As Facebook.FacebookClient
-        Dim _c As New Dictionary(Of String, Object)
-        Dim uploadParams, albumID As Object
+        Dim _c As Dictionary(Of String, Object)
+        Dim uploadParams As Object
         Dim _Result As Object
 
         Dim albumItem As ListItem
@@ -545,7 +532,7 @@ Partial Public Class frmFbMain
                     {"uid", CLng(frmFbMain.targetId)}}
 
 
-                albumID = _fbClient.Post(uploadParams)
+                _fbClient.Post(uploadParams)
 
             Else
                 _c = New Dictionary(Of String, Object) From _

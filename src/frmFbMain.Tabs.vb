@@ -22,7 +22,7 @@ Partial Public Class frmFbMain
                 Dim strquery As String = String.Empty
                 ' Rows come back with columns in the order aid, can_upload, name, and the indexes
                 ' 0, 1 and 2 below depend on that order.
-                strquery = String.Format("SELECT aid,can_upload,name FROM album WHERE owner=" & targetId)
+                strquery = "SELECT aid,can_upload,name FROM album WHERE owner=" & targetId
                 Dim fb As New FacebookClient(token)
                 Dim queryResultList As IList(Of Object) = fb.Query(strquery)
                 cmbAlbum.Items.Clear()
@@ -170,7 +170,7 @@ Partial Public Class frmFbMain
             Parameters.method = "facebook.notes.create"
             Parameters.title = txtNoteTitle.Text
             Parameters.content = txtNoteHonbun.Text
-            Dim result As Object = fb.Post(Parameters)
+            fb.Post(Parameters)
             MsgBox("ノート投稿が完了しました", MsgBoxStyle.Information, "投稿完了")
             ' Fields are cleared only after a successful post, so text is kept for a retry when
             ' Post throws.
@@ -201,7 +201,7 @@ Partial Public Class frmFbMain
         End If
         Try
             Dim fb As New FacebookClient(token)
-            Dim parameters As New Dictionary(Of String, Object)()
+            Dim parameters As Dictionary(Of String, Object)
             ' The uid key is sent only when a group or page target is set.
             If Not String.IsNullOrEmpty(targetId) Then
                 parameters = New Dictionary(Of String, Object)() From { _
@@ -217,7 +217,7 @@ Partial Public Class frmFbMain
                 {"comment", txtLinkShosai.Text}
                 }
             End If
-            Dim ret As Object = fb.Post(parameters)
+            fb.Post(parameters)
 
             MsgBox("リンク投稿が完了しました", MsgBoxStyle.Information, "投稿完了")
             ' Cleared only on success; on error the link and comment remain.
@@ -302,22 +302,15 @@ Partial Public Class frmFbMain
                 errLog(DirName, ex.StackTrace)
             End Try
             If cmbCTemplate.Items.Count > 0 Then
-                Dim temp As Integer
                 ' The saved index is restored only if it still exists after the templates were
                 ' re-read. With 3 templates and a saved index of 5, or a saved index of -1, the
                 ' first template is used.
-                If cmbCTemplate.Items.Count - 1 < SelectedIndex OrElse SelectedIndex <= -1 Then
-                    temp = 0
-                Else
-                    temp = 1
-                End If
-                ' temp is an Integer tested as a Boolean, where any nonzero value counts as True.
                 ' After Clear the index is -1, so either assignment raises SelectedIndexChanged
                 ' and reapplies the template through ChengeTemp.
-                If temp Then
-                    cmbCTemplate.SelectedIndex = SelectedIndex
-                Else
+                If cmbCTemplate.Items.Count - 1 < SelectedIndex OrElse SelectedIndex <= -1 Then
                     cmbCTemplate.SelectedIndex = 0
+                Else
+                    cmbCTemplate.SelectedIndex = SelectedIndex
                 End If
             End If
         End If

@@ -1,5 +1,4 @@
 Imports Facebook
-Imports Facebook.FacebookService
 Imports System.Runtime.InteropServices
 Imports System.Windows.Forms
 

@@ -91,7 +91,6 @@ Public Class XMLData
             If System.IO.File.Exists(frmFbMain.DirName & "snsTemplate.xml") Then
                 Dim fs As New System.IO.FileStream(frmFbMain.DirName & "snsTemplate.xml", System.IO.FileMode.Open)
                 Try
-                    Dim err As Boolean = False
                     list = CType(srl.Deserialize(fs), XMLTemplate())
                     Return list
                 Catch ex As Exception
