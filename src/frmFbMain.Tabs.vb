@@ -569,7 +569,7 @@ Partial Public Class frmFbMain
         GetPrivateProfileString(ApName, KeyName, Defaults, res, Len(res), Filename)
         ' The API ends the value with a NUL, and the text before it is the result. Strings pass
         ' through the ANSI entry point, so characters outside the system code page do not survive.
-        Return Microsoft.VisualBasic.Left(res, InStr(res, Chr(0)) - 1)
+        Return Microsoft.VisualBasic.Left(res, InStr(res, vbNullChar) - 1)
     End Function
 
     Sub PutIni(ByVal ApName As String, ByVal KeyName As String, ByVal Param As String, ByVal Filename As String)
